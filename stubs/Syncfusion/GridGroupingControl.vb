@@ -307,14 +307,35 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             End Set
         End Property
 
-        ''' <summary>
-        ''' The grid's rows in their current order, the row for a new record left out.
-        ''' </summary>
-        Public ReadOnly Property Records As List(Of Record)
+        Public ReadOnly Property Records As GridRecords
             Get
-                Return (From oLinha As DataGridViewRow In oGrelha.Rows
-                        Where Not oLinha.IsNewRow
-                        Select New Record(CType(oLinha.DataBoundItem, DataRowView))).ToList()
+                Return New GridRecords(oGrelha)
+            End Get
+        End Property
+
+    End Class
+
+    ''' <summary>
+    ''' The grid's rows in their current order, the row for a new record, always the last, left
+    ''' out. A record is read from its row when it is asked for.
+    ''' </summary>
+    Public Class GridRecords
+
+        Private ReadOnly oGrelha As GridGroupingControl
+
+        Public Sub New(ByVal oGrelha As GridGroupingControl)
+            Me.oGrelha = oGrelha
+        End Sub
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return oGrelha.Rows.Count - If(oGrelha.Rows.Count > 0 AndAlso oGrelha.Rows(oGrelha.Rows.Count - 1).IsNewRow, 1, 0)
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(ByVal iIndice As Integer) As Record
+            Get
+                Return New Record(CType(oGrelha.Rows(iIndice).DataBoundItem, DataRowView))
             End Get
         End Property
 
