@@ -65,9 +65,10 @@ Public Class FrmAnular
     Private Sub Bt_Conf_Click(sender As Object, e As EventArgs) Handles Bt_Conf.Click
         Dim Resp As MsgBoxResult
         Dim Linha As String = ""
+        Dim iAno, iMes As Short
 
-        ' Only empty text is rejected here.
-        If Tb_Ano.Text = "" Or Tb_Mes.Text = "" Or Tb_F1.Text = "" Or Tb_F2.Text = "" Then
+        ' Year and month must read as Short numbers, and the employee bounds must not be empty.
+        If Not Short.TryParse(Tb_Ano.Text, iAno) Or Not Short.TryParse(Tb_Mes.Text, iMes) Or Tb_F1.Text = "" Or Tb_F2.Text = "" Then
             MsgBox("Deve preencher os campos!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Seguros")
             Exit Sub
         End If
@@ -82,9 +83,9 @@ Public Class FrmAnular
         Resp = MsgBox(Linha, MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Seguros")
 
         If Resp = MsgBoxResult.Yes Then
-            ' Year and month are converted to Short here, and the employee bounds are passed on as
-            ' the typed text.
-            oDados.ApagaMensagens(CShort(Tb_Ano.Text), CShort(Tb_Mes.Text), Tb_F1.Text, Tb_F2.Text)
+            ' Year and month go as the Short numbers read above, and the employee bounds are passed
+            ' on as the typed text.
+            oDados.ApagaMensagens(iAno, iMes, Tb_F1.Text, Tb_F2.Text)
             MsgBox("Tarefa concluída!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Seguros")
         End If
 

@@ -107,6 +107,8 @@ Public Class FrmImportar
             engine.Dispose()
             bPode = True
         Catch ex As Exception
+            engine.ThrowNotSavedOnDestroy = False
+            engine.Dispose()
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Seguros")
             bPode = False
         End Try
@@ -153,8 +155,8 @@ Public Class FrmImportar
                     drTT("NoFunc") = drEv(2)
                     drTT("NomeFunc") = sNome
                     ' This 50-character cut is what GravarMensagens saves, so a 60-character
-                    ' message is stored as its first 50.
-                    drTT("Mensagem") = Mid(drEv(3), 1, 50)
+                    ' message is stored as its first 50; an empty cell gives an empty message.
+                    drTT("Mensagem") = Mid(drEv(3) & "", 1, 50)
                     drTT("Existe") = Existe
                     ' drEv(1) is converted to Int16 for LerMes; sMes was reset to "", so a number
                     ' outside 0 to 14 leaves Mes blank.

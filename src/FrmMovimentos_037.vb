@@ -68,9 +68,13 @@ Public Class FrmMovimentos_037
         StrMSG &= "Vai proceder à atualização da alteração 037 associadas aos funcionários!" & vbCrLf & vbCrLf
         StrMSG &= "Pretende continuar?"
         If MsgBox(StrMSG, MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, "Seguros") = MsgBoxResult.Yes Then
-            ' CInt throws on an empty or non-numeric field.
-            Dim TbAno As Integer = CInt(Tb_Ano.Text)               ' ano processamento 
-            Dim TbMes As Integer = CInt(Tb_Mes.Text)               ' mes processamento
+            Dim TbAno As Integer               ' ano processamento 
+            Dim TbMes As Integer               ' mes processamento
+            ' An empty or non-numeric field, or a month outside 1 to 12, stops here with a message.
+            If Not Integer.TryParse(Tb_Ano.Text, TbAno) Or Not Integer.TryParse(Tb_Mes.Text, TbMes) Or TbMes < 1 Or TbMes > 12 Then
+                MsgBox("Deve preencher os campos!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Seguros")
+                Exit Sub
+            End If
             Dim AnoRefen As Integer = 0
             Dim MesRefen As Integer = 0
             ' The reference period is the month before processing; January wraps to December of
@@ -115,9 +119,11 @@ Public Class FrmMovimentos_037
                             If oRowAux("Quant") > 0 Then
                                 Dim Myd As DataTable = oDados.LerMovimentos(NFunc, StrDtIni2, StrDtFim2)      ' ja existe alteração para o mês referente
                                 If Myd.Rows.Count > 0 Then
+                                    ' The quantity goes once, onto the first of the rows.
                                     For Each oRow As DataRow In Myd.Rows
                                         Myd.Rows(0)("Qtd") += oRowAux("Quant")
                                         Call oDados.Atualiza(Myd)
+                                        Exit For
                                     Next
                                 Else
                                     Myd = oDados.LerUmMovimento(NFunc, StrDtIni, StrDtFim)      ' ainda não existe alteração para o mês referente

@@ -118,6 +118,8 @@ Public Class FrmProcessar
 
             bPode = True
         Catch ex As Exception
+            excelEngine.ThrowNotSavedOnDestroy = False
+            excelEngine.Dispose()
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Seguros")
             bPode = False
         End Try
@@ -205,6 +207,11 @@ Public Class FrmProcessar
 
         sNome = UCase(Tb_Fic_P.Text)
         iPos = InStr(sNome, ".EUR")
+        ' With no ".EUR" after four MMYY digits, as in an empty box, there is no month to take.
+        If iPos < 5 OrElse Not IsNumeric(Mid(sNome, iPos - 4, 4)) Then
+            MsgBox("Falta preencher a identificação do ficheiro principal!", MsgBoxStyle.Critical, "Seguros")
+            Exit Sub
+        End If
         ' Month and year come from the four characters just before ".EUR" in the main file name,
         ' as MMYY. A name ending "0324.EUR" gives month 3 and year 2024. InStr runs on the
         ' upper-cased copy, but the same length means iPos also fits the original text.
@@ -359,7 +366,7 @@ Public Class FrmProcessar
                         bPodeCriar = True
 
                         'Cria estrutura do ficheiro
-                        Using ficheiroSaida As New StreamWriter(Tb_Fic_R.Text, True)
+                        Using ficheiroSaida As New StreamWriter(Tb_Fic_R.Text, False)
                             If dtFunc.Rows.Count > 0 Then
                                 sMsg = sPrimeiraLinha & vbCrLf
                                 ficheiroSaida.Write(sMsg)
@@ -525,6 +532,7 @@ Public Class FrmProcessar
                     sMsg = "Ficheiro :" & sFicP & vbCrLf & "Registo: " & iNoReg & "  está inconsistente."
                     MsgBox(sMsg, MsgBoxStyle.Critical, "Seguros")
                     bOk = False
+                    rEntrada.Close()
                     Exit Sub
                 End If
             Next
@@ -550,6 +558,7 @@ Public Class FrmProcessar
                     sMsg = "Ficheiro :" & sFicS & vbCrLf & "Registo: " & iNoReg & "  está inconsistente."
                     MsgBox(sMsg, MsgBoxStyle.Critical, "Seguros")
                     bOk = False
+                    rEntrada2.Close()
                     Exit Sub
                 End If
             Next
@@ -648,7 +657,7 @@ Public Class FrmProcessar
                         End If
                     End If
                 Case 2     'Fx. segundo
-                    If Not IsDBNull(sLinha) Then
+                    If Not IsNothing(sLinha) Then
                         If Mid(sLinha, 1, 2) = "R0" Then
                         ElseIf Mid(sLinha, 1, 2) = "R1" Then
                             ConstroiDtEstab(sLinha)

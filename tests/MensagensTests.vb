@@ -23,13 +23,17 @@ Public Class MensagensTests
             oForm.Show()
             oForm.Tb_F1.Text = "1"
             Assert.Equal({"Deve preencher os campos!"}, Responder(AddressOf oForm.Bt_Conf.PerformClick, "OK"))
+            oForm.Tb_Ano.Text = " "
+            oForm.Tb_F2.Text = "1"
+            Assert.Equal({"Deve preencher os campos!"}, Responder(AddressOf oForm.Bt_Conf.PerformClick, "OK"))
         End Using
         Assert.Equal({"2024/3/1 a"}, Linhas(Mensagens))
     End Sub
 
     ''' <summary>
-    ''' The sheet holds a message for a new one, one that replaces a message already there, and
-    ''' one for a staff number that Func1 does not know, which is shown and not saved.
+    ''' The sheet holds a message for a new one, one that replaces a message already there, one
+    ''' for a staff number that Func1 does not know, which is shown and not saved, and an empty
+    ''' message, saved empty.
     ''' </summary>
     <Fact>
     Public Sub ImportarGravaAsMensagensDaFolha()
@@ -42,11 +46,11 @@ Public Class MensagensTests
             oForm.ColocaGrelha()
             Assert.Equal({"Ano", "Mês", "Func.", "Nome Funcionário", "Mensagem"},
                          From oColuna As DataGridViewColumn In oForm.Grid.Columns Where oColuna.Visible Select oColuna.HeaderText)
-            Assert.Equal({"Março Ana Silva", "Março Bruno Costa", "Março Funcionário não existente"},
+            Assert.Equal({"Março Ana Silva", "Março Bruno Costa", "Março Funcionário não existente", "Abril Ana Silva"},
                          From oLinha As DataGridViewRow In oForm.Grid.Rows Select oLinha.Cells("Mes").Value & " " & oLinha.Cells("NomeFunc").Value)
             Assert.Equal("Tarefa concluída!", Responder(AddressOf oForm.Bt_Conf.PerformClick, "Yes", "OK").Last())
         End Using
-        Assert.Equal({"2024/3/101 Bom trabalho em março", "2024/3/102 Texto novo"}, Linhas(Mensagens))
+        Assert.Equal({"2024/3/101 Bom trabalho em março", "2024/3/102 Texto novo", "2024/4/101 "}, Linhas(Mensagens))
     End Sub
 
 End Class

@@ -22,7 +22,7 @@ Public Class ProcessarTests
     ''' March 2024: Ana's base of 100.00 from Mov goes into her " P" record, the sheet's totals
     ''' less the base become SR records, Bruno's "-" record makes a group of its own, and the
     ''' secondary file's establishment 0002 comes last, each group between its R1 and an R3 whose
-    ''' rate is the sum of SegSoc's two rates.
+    ''' rate is the sum of SegSoc's two rates. What the result file held before is replaced.
     ''' </summary>
     <Fact>
     Public Sub ConfirmarEscreveOFicheiroDasSeguradoras()
@@ -31,16 +31,19 @@ Public Class ProcessarTests
         Dim sResultado As String
         Using oForm As New FrmProcessar
             sResultado = Escolher(oForm, Dados("SEG0324.EUR"), Dados("Seguradoras.xlsx"))
+            File.WriteAllText(sResultado, "R0 antigo" & vbCrLf)
             Assert.Equal("Tarefa concluída!", Responder(AddressOf oForm.Bt_Conf.PerformClick, "Yes", "OK").Last())
         End Using
         Assert.Equal(File.ReadAllLines(Dados("Resultado0324.EUR")), File.ReadAllLines(sResultado))
     End Sub
 
     <Fact>
-    Public Sub ConfirmarSemExcelNaoEscreve()
+    Public Sub ConfirmarSemPrincipalOuExcelNaoEscreve()
         NovaBase(Base)
         Using oForm As New FrmProcessar
-            Dim sResultado = Escolher(oForm, Dados("SEG0324.EUR"), "")
+            Dim sResultado = Escolher(oForm, "", "")
+            Assert.Equal({"Falta preencher a identificação do ficheiro principal!"}, Responder(AddressOf oForm.Bt_Conf.PerformClick, "OK"))
+            oForm.Tb_Fic_P.Text = Dados("SEG0324.EUR")
             Assert.Equal("Falta preencher a identificação do ficheiro Excel!", Responder(AddressOf oForm.Bt_Conf.PerformClick, "Yes", "OK").Last())
             Assert.False(File.Exists(sResultado))
         End Using
