@@ -26,7 +26,7 @@ Public Class Cl_Dados
 
         Dim oAcesso As New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         LerFuncfromMov = oAcesso.DataTable_Get(sSql)
 
         oAcesso = Nothing
@@ -45,7 +45,7 @@ Public Class Cl_Dados
 
         Dim oAcesso As New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         LerQuantMov = oAcesso.DataTable_Get(sSql)
 
         oAcesso = Nothing
@@ -63,7 +63,7 @@ Public Class Cl_Dados
 
         Dim oAcesso As New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         LerMovimentos = oAcesso.DataTable_Get(sSql)
 
         oAcesso = Nothing
@@ -82,7 +82,7 @@ Public Class Cl_Dados
 
         Dim oAcesso As New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         LerUmMovimento = oAcesso.DataTable_Get(sSql)
 
         oAcesso = Nothing
@@ -113,7 +113,7 @@ Public Class Cl_Dados
         Next
 
         Dim oAcesso As New AcessoDados
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         ' All updates run in one transaction, so either every row is written or none is.
         bRes = oAcesso.ExecutaSqlEmTransacao(colSql)
 
@@ -146,7 +146,7 @@ Public Class Cl_Dados
         Next
 
         Dim oAcesso As New AcessoDados
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         bRes = oAcesso.ExecutaSqlEmTransacao(colSql)
 
         oAcesso = Nothing
@@ -162,13 +162,12 @@ Public Class Cl_Dados
 
         Dim sSql As String = String.Empty
         Dim bRes As Boolean = False
-        Dim colSql As New List(Of String)
 
         ' Runs as a single statement and removes only code 037 movements in the inclusive range.
         sSql = " Delete  movmanua where NFunc='" & SqlTexto(sNFunc) & "' and (DTALT >= CONVERT(DATETIME, '" & SqlTexto(sDataInicial) & "', 102)  and DTALT <= CONVERT(DATETIME, '" & SqlTexto(sDataFinal) & "', 102)) and cdAlt='037' "
 
         Dim oAcesso As New AcessoDados
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         bRes = oAcesso.ExecutaSql(sSql)
 
         oAcesso = Nothing
@@ -181,8 +180,6 @@ Public Class Cl_Dados
     Public Function UpdateMovDT() As Boolean
 
         Dim sSql = String.Empty
-        Dim bRes As Boolean = False
-        Dim colSql As New List(Of String)
 
         sSql = " Update movmanua"
         sSql &= " Set DTREF = DTALT"
@@ -192,7 +189,7 @@ Public Class Cl_Dados
 
         Dim oAcesso = New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         UpdateMovDT = oAcesso.ExecutaSql(sSql)
 
         oAcesso = Nothing
@@ -203,8 +200,6 @@ Public Class Cl_Dados
     Public Function UpdateMovVal() As Boolean
 
         Dim sSql = String.Empty
-        Dim bRes As Boolean = False
-        Dim colSql As New List(Of String)
 
         sSql = " Update movmanua"
         sSql &= " Set valunit = 1"
@@ -213,7 +208,7 @@ Public Class Cl_Dados
 
         Dim oAcesso = New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         UpdateMovVal = oAcesso.ExecutaSql(sSql)
 
         oAcesso = Nothing
@@ -226,7 +221,6 @@ Public Class Cl_Dados
 
         Dim sSql As String = String.Empty
         Dim bRes As Boolean = False
-        Dim colSql As New List(Of String)
 
         sSql = " Delete from Mensagens where"
         ' NFunc bounds compare as text and are inclusive, so with "1" to "2" the value "10" falls
@@ -234,7 +228,7 @@ Public Class Cl_Dados
         sSql = sSql & "  Ano= " & iAno & "  and Mes=" & iMes & " and NFunc>='" & SqlTexto(sNFuncI) & "'   and NFunc<='" & SqlTexto(sNFuncF) & "'"
 
         Dim oAcesso As New AcessoDados
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         bRes = oAcesso.ExecutaSql(sSql)
 
         oAcesso = Nothing
@@ -252,7 +246,7 @@ Public Class Cl_Dados
 
         Dim oAcesso As New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         LerFuncionario = oAcesso.DataTable_Get(sSql)
 
         oAcesso = Nothing
@@ -269,7 +263,7 @@ Public Class Cl_Dados
 
         Dim oAcesso As New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         LerUmaMensagem = oAcesso.DataTable_Get(sSql)
 
         oAcesso = Nothing
@@ -307,7 +301,7 @@ Public Class Cl_Dados
         Next
 
         Dim oAcesso As New AcessoDados
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         bRes = oAcesso.ExecutaSqlEmTransacao(colSql)
 
         oAcesso = Nothing
@@ -326,7 +320,7 @@ Public Class Cl_Dados
 
         Dim oAcesso As New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         LerFuncSS = oAcesso.DataTable_Get(sSql)
 
         oAcesso = Nothing
@@ -342,7 +336,7 @@ Public Class Cl_Dados
 
         Dim oAcesso As New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         LerSegSoc = oAcesso.DataTable_Get(sSql)
 
         oAcesso = Nothing
@@ -359,7 +353,7 @@ Public Class Cl_Dados
 
         Dim oAcesso As New AcessoDados
 
-        oAcesso.ConectionString = mySession.ConnectionString.ToString
+        oAcesso.ConectionString = mySession.ConnectionString
         LerMovSA = oAcesso.DataTable_Get(sSql)
 
         oAcesso = Nothing
