@@ -218,7 +218,7 @@ Public Class FrmImportar
     Public Sub ActGrelha(bPodeAdicionar As Boolean, bPodeApagar As Boolean, bPodeEditar As Boolean)
         With Grid
             .GridVisualStyles = Syncfusion.Windows.Forms.GridVisualStyles.Office2016Colorful 'Office2016Colorful
-            .EnableAutoSize() = True
+            .EnableAutoSize = True
             .Table.DefaultRecordRowHeight = 20
             .Table.DefaultColumnHeaderRowHeight = 20
             .AllowedOptimizations = EngineOptimizations.DisableCounters
@@ -241,57 +241,57 @@ Public Class FrmImportar
             .TableDescriptor.Columns("Ano").Width = 50
             .TableDescriptor.Columns("Ano").HeaderText = "Ano"
             'alinhamento à esquerda 
-            CType(.TableDescriptor.Columns("Ano").Appearance.AnyRecordFieldCell, GridStyleInfo).HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
+            .TableDescriptor.Columns("Ano").Appearance.AnyRecordFieldCell.HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
             'alinhamento ao centro 
-            CType(.TableDescriptor.Columns("Ano").Appearance.AnyRecordFieldCell, GridStyleInfo).VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
+            .TableDescriptor.Columns("Ano").Appearance.AnyRecordFieldCell.VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
             .TableDescriptor.Columns("Ano").ReadOnly = True
             '
             .TableDescriptor.Columns("Mes").Width = 90
             .TableDescriptor.Columns("Mes").HeaderText = "Mês"
             'alinhamento à esquerda 
-            CType(.TableDescriptor.Columns("Mes").Appearance.AnyRecordFieldCell, GridStyleInfo).HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
+            .TableDescriptor.Columns("Mes").Appearance.AnyRecordFieldCell.HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
             'alinhamento ao centro 
-            CType(.TableDescriptor.Columns("Mes").Appearance.AnyRecordFieldCell, GridStyleInfo).VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
+            .TableDescriptor.Columns("Mes").Appearance.AnyRecordFieldCell.VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
             .TableDescriptor.Columns("Mes").ReadOnly = True
             '
             .TableDescriptor.Columns("NoFunc").Width = 70
             .TableDescriptor.Columns("NoFunc").HeaderText = "Func."
             'alinhamento à esquerda 
-            CType(.TableDescriptor.Columns("NoFunc").Appearance.AnyRecordFieldCell, GridStyleInfo).HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
+            .TableDescriptor.Columns("NoFunc").Appearance.AnyRecordFieldCell.HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
             'alinhamento ao centro 
-            CType(.TableDescriptor.Columns("NoFunc").Appearance.AnyRecordFieldCell, GridStyleInfo).VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
+            .TableDescriptor.Columns("NoFunc").Appearance.AnyRecordFieldCell.VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
             .TableDescriptor.Columns("NoFunc").ReadOnly = True
             '
             .TableDescriptor.Columns("NomeFunc").Width = 190
             .TableDescriptor.Columns("NomeFunc").HeaderText = "Nome Funcionário"
             'alinhamento à esquerda 
-            CType(.TableDescriptor.Columns("NomeFunc").Appearance.AnyRecordFieldCell, GridStyleInfo).HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
+            .TableDescriptor.Columns("NomeFunc").Appearance.AnyRecordFieldCell.HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
             'alinhamento ao centro 
-            CType(.TableDescriptor.Columns("NomeFunc").Appearance.AnyRecordFieldCell, GridStyleInfo).VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
+            .TableDescriptor.Columns("NomeFunc").Appearance.AnyRecordFieldCell.VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
             .TableDescriptor.Columns("NomeFunc").ReadOnly = True
             '
             .TableDescriptor.Columns("Mensagem").Width = 325
             .TableDescriptor.Columns("Mensagem").HeaderText = "Mensagem"
             'alinhamento à esquerda 
-            CType(.TableDescriptor.Columns("Mensagem").Appearance.AnyRecordFieldCell, GridStyleInfo).HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
+            .TableDescriptor.Columns("Mensagem").Appearance.AnyRecordFieldCell.HorizontalAlignment = GridHorizontalAlignment.Left  'alinhamento à esquerda 
             'alinhamento ao centro 
-            CType(.TableDescriptor.Columns("Mensagem").Appearance.AnyRecordFieldCell, GridStyleInfo).VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
+            .TableDescriptor.Columns("Mensagem").Appearance.AnyRecordFieldCell.VerticalAlignment = GridVerticalAlignment.Middle  'alinhamento ao centro 
             .TableDescriptor.Columns("Mensagem").ReadOnly = True
             '
             .TableDescriptor.Columns("MesNum").Width = 80
             .TableDescriptor.Columns("MesNum").HeaderText = "MesNum"
-            CType(.TableDescriptor.Columns("MesNum").Appearance.AnyRecordFieldCell, GridStyleInfo).HorizontalAlignment = GridHorizontalAlignment.Center
+            .TableDescriptor.Columns("MesNum").Appearance.AnyRecordFieldCell.HorizontalAlignment = GridHorizontalAlignment.Center
             'alinhamento ao centro 
-            CType(.TableDescriptor.Columns("MesNum").Appearance.AnyRecordFieldCell, GridStyleInfo).VerticalAlignment = GridVerticalAlignment.Middle 'alinhamento ao centro 
+            .TableDescriptor.Columns("MesNum").Appearance.AnyRecordFieldCell.VerticalAlignment = GridVerticalAlignment.Middle 'alinhamento ao centro 
             ' MesNum and Existe are hidden but stay in the records, because GravarMensagens reads
             ' both by these column names.
             .TableDescriptor.VisibleColumns.Remove("MesNum")
             '
             .TableDescriptor.Columns("Existe").Width = 80
             .TableDescriptor.Columns("Existe").HeaderText = "Existe"
-            CType(.TableDescriptor.Columns("Existe").Appearance.AnyRecordFieldCell, GridStyleInfo).HorizontalAlignment = GridHorizontalAlignment.Center
+            .TableDescriptor.Columns("Existe").Appearance.AnyRecordFieldCell.HorizontalAlignment = GridHorizontalAlignment.Center
             'alinhamento ao centro 
-            CType(.TableDescriptor.Columns("Existe").Appearance.AnyRecordFieldCell, GridStyleInfo).VerticalAlignment = GridVerticalAlignment.Middle 'alinhamento ao centro 
+            .TableDescriptor.Columns("Existe").Appearance.AnyRecordFieldCell.VerticalAlignment = GridVerticalAlignment.Middle 'alinhamento ao centro 
             .TableDescriptor.VisibleColumns.Remove("Existe")
         End With
     End Sub
@@ -322,7 +322,7 @@ Public Class FrmImportar
         Dim ExisteMensagem As Short
         '
         For i = 0 To RecQt
-            RecGrid = CType(Grid.Table.Records(i), Record)
+            RecGrid = Grid.Table.Records(i)
             ' Rows need a year, a staff number and Existe = 1; rows for unknown staff are skipped
             ' here.
             If RecGrid.GetValue("Ano") > "" And
