@@ -319,7 +319,7 @@ Public Class FrmImportar
         Dim i As Int16
         Dim dtMsg As DataTable
         Dim dtRow As DataRow
-        Dim ExisteMensagem As Short
+        Dim iModo As Short
         '
         For i = 0 To RecQt
             RecGrid = Grid.Table.Records(i)
@@ -340,12 +340,12 @@ Public Class FrmImportar
                     dtMsg.Rows.Add(dtRow)
                     ' GravaMensagem gets 1 when the row was just added and 0 when the text of the
                     ' existing row was changed.
-                    ExisteMensagem = 1
+                    iModo = 1
                 Else
                     dtMsg.Rows(0).Item("Texto") = RecGrid.GetValue("Mensagem")
-                    ExisteMensagem = 0
+                    iModo = 0
                 End If
-                oDados.GravaMensagem(ExisteMensagem, dtMsg, RecGrid.GetValue("Ano"), RecGrid.GetValue("MesNum"), RecGrid.GetValue("NoFunc"))
+                oDados.GravaMensagem(iModo, dtMsg, RecGrid.GetValue("Ano"), RecGrid.GetValue("MesNum"), RecGrid.GetValue("NoFunc"))
             End If
         Next
     End Sub
