@@ -180,8 +180,6 @@ Public Class FrmImportar
             sMes = "Todos Meses"
         ElseIf iMes = 1 Then
             sMes = "Janeiro"
-        ElseIf iMes = 1 Then
-            sMes = "Janeiro"
         ElseIf iMes = 2 Then
             sMes = "Fevereiro"
         ElseIf iMes = 3 Then
