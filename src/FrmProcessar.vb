@@ -152,7 +152,6 @@ Public Class FrmProcessar
     Private Sub Bt_Fic_P_Click(sender As Object, e As EventArgs) Handles Bt_Fic_P.Click
 
         Dim sFilePath As String
-        Dim bPode As Boolean = True
 
         sFilePath = GetFile(1)
 
@@ -167,7 +166,6 @@ Public Class FrmProcessar
     Private Sub Bt_Fic_S_Click(sender As Object, e As EventArgs) Handles Bt_Fic_S.Click
 
         Dim sFilePath As String
-        Dim bPode As Boolean = True
 
         sFilePath = GetFile(1)
 
@@ -182,7 +180,6 @@ Public Class FrmProcessar
     Private Sub Bt_Fic_R_Click(sender As Object, e As EventArgs) Handles Bt_Fic_R.Click
 
         Dim sFilePath As String
-        Dim bPode As Boolean = True
 
         sFilePath = GetFile(1)
 
@@ -202,7 +199,6 @@ Public Class FrmProcessar
         Dim sMsg As String
         Dim bCriado As Boolean
         Dim NoFich As Short
-        Dim AnoMesRef As String
 
 
         sNome = UCase(Tb_Fic_P.Text)
@@ -251,7 +247,6 @@ Public Class FrmProcessar
 
                         sPrimeiraLinha = ""
                         NoFich = -1
-                        AnoMesRef = ""
                         CriaDtFunc()
                         CriaDtEstab()
                         CriaDtTotais()
@@ -293,7 +288,7 @@ Public Class FrmProcessar
                                     ' 1334.50, written as "000133450".
                                     If decBase > 0 Then
                                         Dim FoundRowsF() As DataRow
-                                        FoundRowsF = dtFunc.Select(("NISSPS='" & sEstabEee & "' and NEGPOS=1 and NATREM=' P'"))
+                                        FoundRowsF = dtFunc.Select("NISSPS='" & sEstabEee & "' and NEGPOS=1 and NATREM=' P'")
                                         If FoundRowsF.Count = 0 Then
                                             ' With no " P" record to take the base, the base is
                                             ' cleared, so the full sheet total goes into the new
@@ -312,10 +307,9 @@ Public Class FrmProcessar
                                     End If
 
                                     Dim FoundRows() As DataRow
-                                    FoundRows = dtFunc.Select(("NISSPS='" & sEstabEee & "' "))
+                                    FoundRows = dtFunc.Select("NISSPS='" & sEstabEee & "' ")
                                     If FoundRows.Count > 0 Then
                                         Dim sValRet As String
-                                        Dim index As Integer
                                         Dim valorDecimal As Decimal
                                         Dim Row1(15) As String
                                         ' The new record copies all 16 columns of the person's
@@ -324,7 +318,6 @@ Public Class FrmProcessar
                                         For i As Integer = 0 To 15
                                             Row1(i) = FoundRows(0)(i)
                                         Next
-                                        index = 0
                                         ' Column 6 is the sheet total. Commas become dots because
                                         ' Val reads only a dot as the decimal separator. The total
                                         ' minus the base, in cents and truncated: "250,75" with a
@@ -357,7 +350,6 @@ Public Class FrmProcessar
                         Dim sSegSoc As String
                         Dim sTaxa As String
                         Dim decTotRem As Decimal
-                        Dim oEncoding As System.Text.Encoding
                         Dim bPodeCriar As Boolean
                         sNisSEE = String.Empty
                         iEstab = String.Empty
@@ -802,13 +794,12 @@ Public Class FrmProcessar
     Private Sub CriaR1(ByVal Estab As String, ByVal AnoMesRef As String, ByRef sReg As String, ByRef bPode As Boolean)
 
         Dim iPos As Integer
-        Dim sVal1 As String
         Dim FoundRows() As DataRow
         bPode = False
 
         ' The establishment header must match both ESTABEE and the reference month. When several
         ' match, the first one is used.
-        FoundRows = dtEstab.Select(("ESTABEE='" & Estab & "' and DATREM='" & AnoMesRef & "' "))
+        FoundRows = dtEstab.Select("ESTABEE='" & Estab & "' and DATREM='" & AnoMesRef & "' ")
         If FoundRows.Count > 0 Then
             sReg = ""
             iPos = 0
