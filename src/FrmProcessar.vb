@@ -198,7 +198,7 @@ Public Class FrmProcessar
         Dim iPos As Short
         Dim sMsg As String
         Dim bCriado As Boolean
-        Dim NoFich As Short
+        Dim iNegPos As Short
 
 
         sNome = UCase(Tb_Fic_P.Text)
@@ -246,7 +246,7 @@ Public Class FrmProcessar
                     Else
 
                         sPrimeiraLinha = ""
-                        NoFich = -1
+                        iNegPos = -1
                         CriaDtFunc()
                         CriaDtEstab()
                         CriaDtTotais()
@@ -269,7 +269,7 @@ Public Class FrmProcessar
                                 'Linha maior que a primeira
                                 If Not IsDBNull(row(0)) Then
                                     'Se o Nº Func estiver preenchido
-                                    Dim sEstabEee As String
+                                    Dim sNissPs As String
                                     Dim sNumFunc As String
                                     Dim decBase As Decimal
                                     Dim dValRem As Decimal
@@ -277,7 +277,7 @@ Public Class FrmProcessar
                                     ' Column 1 of the sheet is matched against NISSPS in the .EUR
                                     ' detail records, and column 0 is the number looked up in the
                                     ' database.
-                                    sEstabEee = row(1)
+                                    sNissPs = row(1)
                                     sNumFunc = row(0)
                                     ProcuraMovSA(sNumFunc, decBase)
 
@@ -288,7 +288,7 @@ Public Class FrmProcessar
                                     ' 1334.50, written as "000133450".
                                     If decBase > 0 Then
                                         Dim FoundRowsF() As DataRow
-                                        FoundRowsF = dtFunc.Select("NISSPS='" & sEstabEee & "' and NEGPOS=1 and NATREM=' P'")
+                                        FoundRowsF = dtFunc.Select("NISSPS='" & sNissPs & "' and NEGPOS=1 and NATREM=' P'")
                                         If FoundRowsF.Count = 0 Then
                                             ' With no " P" record to take the base, the base is
                                             ' cleared, so the full sheet total goes into the new
@@ -307,7 +307,7 @@ Public Class FrmProcessar
                                     End If
 
                                     Dim FoundRows() As DataRow
-                                    FoundRows = dtFunc.Select("NISSPS='" & sEstabEee & "' ")
+                                    FoundRows = dtFunc.Select("NISSPS='" & sNissPs & "' ")
                                     If FoundRows.Count > 0 Then
                                         Dim sValRet As String
                                         Dim valorDecimal As Decimal
@@ -344,15 +344,15 @@ Public Class FrmProcessar
                         'Lê o ficheiro do excel - Fim
 
                         'Ordena e produz ficheiro .EUR
-                        Dim iTipoReg As Short
+                        Dim iNoReg As Short
                         Dim sNisSEE As String
-                        Dim iEstab As String
+                        Dim sEstab As String
                         Dim sSegSoc As String
                         Dim sTaxa As String
                         Dim decTotRem As Decimal
                         Dim bPodeCriar As Boolean
                         sNisSEE = String.Empty
-                        iEstab = String.Empty
+                        sEstab = String.Empty
                         sSegSoc = String.Empty
                         sTaxa = String.Empty
                         bPodeCriar = True
@@ -369,28 +369,28 @@ Public Class FrmProcessar
                                 ' group with an R3 and opens a new one with an R1.
                                 dataView.Sort = "NEGPOS,ESTABEE,SEGSOC,NISSPS"
 
-                                iTipoReg = 0
+                                iNoReg = 0
                                 For Each drv As DataRowView In dataView
 
                                     ' Rows with an empty record type, as built from a blank or
                                     ' short input line, are left out of the output and the totals.
                                     If drv.Item(0) > "" Then
 
-                                        ' NoFich starts at -1, so the first written row always
-                                        ' opens a group. iTipoReg is still 0 then, so no R3 is
+                                        ' iNegPos starts at -1, so the first written row always
+                                        ' opens a group. iNoReg is still 0 then, so no R3 is
                                         ' written before it.
-                                        If drv("NEGPOS") <> NoFich Then
+                                        If drv("NEGPOS") <> iNegPos Then
                                             'É o registo R3 o Seguinte (total do R1)
-                                            If iTipoReg > 0 Then
+                                            If iNoReg > 0 Then
                                                 ' CriaR3 takes the total and count ByRef and resets
                                                 ' both to zero for the next group.
-                                                CriaR3(sMsg, sNisSEE, iEstab, decTotRem, sTaxa, iTipoReg)
+                                                CriaR3(sMsg, sNisSEE, sEstab, decTotRem, sTaxa, iNoReg)
                                                 sMsg = sMsg & vbCrLf
                                                 ficheiroSaida.Write(sMsg)
                                             End If
 
-                                            NoFich = drv("NegPos")
-                                            iEstab = drv("ESTABEE")
+                                            iNegPos = drv("NegPos")
+                                            sEstab = drv("ESTABEE")
                                             sSegSoc = drv("SEGSOC")
                                             sNisSEE = drv("NISSEE")
                                             sTaxa = drv("TAXA")
@@ -398,27 +398,27 @@ Public Class FrmProcessar
                                             ' has this ESTABEE and a DATREM equal to the row's
                                             ' MREFREM. Otherwise the group's detail records and R3
                                             ' are still written without a header.
-                                            CriaR1(iEstab, drv("MREFREM"), sMsg, bPodeCriar)
+                                            CriaR1(sEstab, drv("MREFREM"), sMsg, bPodeCriar)
                                             If bPodeCriar Then
                                                 sMsg = sMsg & vbCrLf
                                                 ficheiroSaida.Write(sMsg)
                                             End If
 
                                         Else
-                                            If iEstab <> drv("ESTABEE") Then
+                                            If sEstab <> drv("ESTABEE") Then
                                                 'É o registo R3 o Seguinte (total do R1)
-                                                If iTipoReg > 0 Then
-                                                    CriaR3(sMsg, sNisSEE, iEstab, decTotRem, sTaxa, iTipoReg)
+                                                If iNoReg > 0 Then
+                                                    CriaR3(sMsg, sNisSEE, sEstab, decTotRem, sTaxa, iNoReg)
                                                     sMsg = sMsg & vbCrLf
                                                     ficheiroSaida.Write(sMsg)
                                                 End If
 
-                                                NoFich = drv("NegPos")
-                                                iEstab = drv("ESTABEE")
+                                                iNegPos = drv("NegPos")
+                                                sEstab = drv("ESTABEE")
                                                 sSegSoc = drv("SEGSOC")
                                                 sNisSEE = drv("NISSEE")
                                                 sTaxa = drv("TAXA")
-                                                CriaR1(iEstab, drv("MREFREM"), sMsg, bPodeCriar)
+                                                CriaR1(sEstab, drv("MREFREM"), sMsg, bPodeCriar)
                                                 If bPodeCriar Then
                                                     sMsg = sMsg & vbCrLf
                                                     ficheiroSaida.Write(sMsg)
@@ -427,18 +427,18 @@ Public Class FrmProcessar
                                             Else
                                                 If sSegSoc <> drv("SEGSOC") Then
                                                     'É o registo R3 o Seguinte (total do R1)
-                                                    If iTipoReg > 0 Then
-                                                        CriaR3(sMsg, sNisSEE, iEstab, decTotRem, sTaxa, iTipoReg)
+                                                    If iNoReg > 0 Then
+                                                        CriaR3(sMsg, sNisSEE, sEstab, decTotRem, sTaxa, iNoReg)
                                                         sMsg = sMsg & vbCrLf
                                                         ficheiroSaida.Write(sMsg)
                                                     End If
 
-                                                    NoFich = drv("NegPos")
-                                                    iEstab = drv("ESTABEE")
+                                                    iNegPos = drv("NegPos")
+                                                    sEstab = drv("ESTABEE")
                                                     sSegSoc = drv("SEGSOC")
                                                     sNisSEE = drv("NISSEE")
                                                     sTaxa = drv("TAXA")
-                                                    CriaR1(iEstab, drv("MREFREM"), sMsg, bPodeCriar)
+                                                    CriaR1(sEstab, drv("MREFREM"), sMsg, bPodeCriar)
                                                     If bPodeCriar Then
                                                         sMsg = sMsg & vbCrLf
                                                         ficheiroSaida.Write(sMsg)
@@ -448,8 +448,8 @@ Public Class FrmProcessar
                                             End If
                                         End If
 
-                                        NoFich = drv("NegPos")
-                                        iEstab = drv("ESTABEE")
+                                        iNegPos = drv("NegPos")
+                                        sEstab = drv("ESTABEE")
                                         sSegSoc = drv("SEGSOC")
                                         sNisSEE = drv("NISSEE")
                                         sTaxa = drv("TAXA")
@@ -458,7 +458,7 @@ Public Class FrmProcessar
                                         ' other sign subtracts.
                                         decTotRem = decTotRem + IIf(drv("SINREM") = "0", RotinasBase.TransformaEmDouble(drv("VALREM")), -RotinasBase.TransformaEmDouble(drv("VALREM")))
 
-                                        iTipoReg = iTipoReg + 1
+                                        iNoReg = iNoReg + 1
                                         sMsg = ""
                                         ' Only the first 13 columns (TPREG to PROFIS) form the
                                         ' record. NEGPOS, SEGSOC and TAXA exist only for sorting
@@ -476,8 +476,8 @@ Public Class FrmProcessar
                                 Next
                                 ' Closes the last open group, which no following row would
                                 ' trigger.
-                                If iTipoReg > 0 Then
-                                    CriaR3(sMsg, sNisSEE, iEstab, decTotRem, sTaxa, iTipoReg)
+                                If iNoReg > 0 Then
+                                    CriaR3(sMsg, sNisSEE, sEstab, decTotRem, sTaxa, iNoReg)
                                     sMsg = sMsg & vbCrLf
                                     ficheiroSaida.Write(sMsg)
                                 End If
