@@ -68,10 +68,10 @@ Public Class FrmMovimentos_037
         StrMSG &= "Vai proceder à atualização da alteração 037 associadas aos funcionários!" & vbCrLf & vbCrLf
         StrMSG &= "Pretende continuar?"
         If MsgBox(StrMSG, MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, "Seguros") = MsgBoxResult.Yes Then
-            Dim TbAno As Integer               ' ano processamento 
-            Dim TbMes As Integer               ' mes processamento
+            Dim iAno As Integer               ' ano processamento 
+            Dim iMes As Integer               ' mes processamento
             ' An empty or non-numeric field, or a month outside 1 to 12, stops here with a message.
-            If Not Integer.TryParse(Tb_Ano.Text, TbAno) Or Not Integer.TryParse(Tb_Mes.Text, TbMes) Or TbMes < 1 Or TbMes > 12 Then
+            If Not Integer.TryParse(Tb_Ano.Text, iAno) Or Not Integer.TryParse(Tb_Mes.Text, iMes) Or iMes < 1 Or iMes > 12 Then
                 MsgBox("Deve preencher os campos!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Seguros")
                 Exit Sub
             End If
@@ -79,15 +79,15 @@ Public Class FrmMovimentos_037
             Dim MesRefen As Integer = 0
             ' The reference period is the month before processing; January wraps to December of
             ' the previous year, e.g. 2024/1 gives 2023/12.
-            If TbMes = 1 Then
-                AnoRefen = TbAno - 1               ' ano referência 
+            If iMes = 1 Then
+                AnoRefen = iAno - 1               ' ano referência 
                 MesRefen = 12               ' mes referência
             Else
-                AnoRefen = TbAno
-                MesRefen = TbMes - 1
+                AnoRefen = iAno
+                MesRefen = iMes - 1
             End If
             ' tratar do data inicial(d1)  => mês processamento
-            Dim dtAux As Date = "19-" & Microsoft.VisualBasic.Strings.Right("000" + TbMes, 2) & "-" & TbAno
+            Dim dtAux As Date = "19-" & Microsoft.VisualBasic.Strings.Right("000" + iMes, 2) & "-" & iAno
             ' Date strings here are read as day-month-year under the current culture. For
             ' processing 2024/3, dtAux is 2024-03-19, d1 2024-02-20 and d2 2024-02-29, so the
             ' window spans the 20th to the last day of the reference month.
