@@ -120,11 +120,8 @@ Public Class FrmMovimentos_037
                                 Dim Myd As DataTable = oDados.LerMovimentos(NFunc, StrDtIni2, StrDtFim2)      ' ja existe alteração para o mês referente
                                 If Myd.Rows.Count > 0 Then
                                     ' The quantity goes once, onto the first of the rows.
-                                    For Each oRow As DataRow In Myd.Rows
-                                        Myd.Rows(0)("Qtd") += oRowAux("Quant")
-                                        Call oDados.Atualiza(Myd)
-                                        Exit For
-                                    Next
+                                    Myd.Rows(0)("Qtd") += oRowAux("Quant")
+                                    Call oDados.Atualiza(Myd)
                                 Else
                                     Myd = oDados.LerUmMovimento(NFunc, StrDtIni, StrDtFim)      ' ainda não existe alteração para o mês referente
                                     ' DtAlt is captured before being overwritten below, so
