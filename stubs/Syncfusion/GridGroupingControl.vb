@@ -88,7 +88,8 @@ Namespace Syncfusion.Windows.Forms.Grid
 
         Public Property VerticalAlignment As GridVerticalAlignment
             Get
-                Return If(Alinhamento() >= 256, 256, If(Alinhamento() >= 16, 16, 1))
+                Return If(Alinhamento() >= GridVerticalAlignment.Bottom, GridVerticalAlignment.Bottom,
+                          If(Alinhamento() >= GridVerticalAlignment.Middle, GridVerticalAlignment.Middle, GridVerticalAlignment.Top))
             End Get
             Set(ByVal value As GridVerticalAlignment)
                 oEstilo.Alignment = HorizontalAlignment * value
