@@ -101,16 +101,15 @@ Public Class FrmImportar
             Dim sheet As IWorksheet = workbook.Worksheets(0)
             dtExcel = sheet.ExportDataTable(sheet.UsedRange, ExcelExportDataTableOptions.DetectColumnTypes)
             workbook.Close()
+            bPode = True
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Seguros")
+            bPode = False
+        Finally
             ' The workbook is only read, so the not-saved check is turned off before the engine is
             ' disposed.
             engine.ThrowNotSavedOnDestroy = False
             engine.Dispose()
-            bPode = True
-        Catch ex As Exception
-            engine.ThrowNotSavedOnDestroy = False
-            engine.Dispose()
-            MsgBox(ex.Message, MsgBoxStyle.Critical, "Seguros")
-            bPode = False
         End Try
     End Sub
     Public Sub ColocaGrelha()

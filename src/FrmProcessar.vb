@@ -113,15 +113,14 @@ Public Class FrmProcessar
             dtExcel = Ws.ExportDataTable(Ws.UsedRange, ExcelExportDataTableOptions.ComputedFormulaValues)
 
             workBook.Close()
-            excelEngine.ThrowNotSavedOnDestroy = False
-            excelEngine.Dispose()
 
             bPode = True
         Catch ex As Exception
-            excelEngine.ThrowNotSavedOnDestroy = False
-            excelEngine.Dispose()
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Seguros")
             bPode = False
+        Finally
+            excelEngine.ThrowNotSavedOnDestroy = False
+            excelEngine.Dispose()
         End Try
 
     End Sub
